@@ -182,6 +182,142 @@ namespace ColorPicker {
                         [System.Runtime.InteropServices.InAttribute()] 
                         [System.Runtime.InteropServices.OutAttribute()] 
                         ref short nHeight);
+        [System.Runtime.InteropServices.DispIdAttribute(1745027140)]
+        CPStyle Style { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027139)]
+        uint IndicatorBackColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027138)]
+        uint Value { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027137)]
+        uint Color { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027136)]
+        bool Enabled { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027135)]
+        CPIndicatorBorderStyle IndicatorBorderStyle { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027134)]
+        uint IndicatorBorderColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027133)]
+        CPIndicatorShape IndicatorShape { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027132)]
+        stdole.StdPicture IndicatorMouseIcon { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027131)]
+        stdole.StdPicture IndicatorPicture { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027130)]
+        short DropdownButtonWidth { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027129)]
+        bool IndicatorDrawFocus { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027128)]
+        bool DirectPopup { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027127)]
+        bool DropDownButton { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027126)]
+        CPAutoTranslateStyle AutoTranslateStyle { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027125)]
+        stdole.StdPicture IndicatorIcon { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027124)]
+        string Caption { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027123)]
+        stdole.StdFont CaptionFont { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027122)]
+        uint CaptionColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027121)]
+        bool EnableToolTips { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027120)]
+        string IndicatorToolTip { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027119)]
+        bool EnableShadows { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027118)]
+        uint TooltipBackColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027117)]
+        uint TooltipForeColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027115)]
+        short TooltipMargin { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027114)]
+        short TooltipMaxWidth { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027113)]
+        uint ShadowColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027112)]
+        short ShadowDepth { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027111)]
+        bool ShadowFadeIn { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027110)]
+        int ShadowFadeTime { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027109)]
+        bool ShadowSoft { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027108)]
+        int ShadowTransparency { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027107)]
+        uint PopupBackColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027106)]
+        CPAppearance Appearance { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027105)]
+        CPColorMode ColorMode { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027104)]
+        bool HighLightVisible { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027103)]
+        uint HighLightColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027102)]
+        CPHighLightWidth HighLightWidth { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027101)]
+        stdole.StdPicture HighLightMouseIcon { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027100)]
+        CPColorBoxBorderStyle ColorBoxBorderStyle { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027099)]
+        short ColorBoxWidth { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027098)]
+        short ColorBoxHeight { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027097)]
+        bool EnableCustomColor { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027096)]
+        stdole.StdFont CustomFont { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027095)]
+        string CustomCaption { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027094)]
+        uint CustomBackColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027093)]
+        uint CustomForeColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027092)]
+        bool ColorChanged { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027091)]
+        CPColorPopupBorderStyle ColorPopupBorderStyle { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027090)]
+        CPWhoIsSelected WhoIsSelected { get; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027089)]
+        stdole.StdPicture CustomButtonIcon { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027088)]
+        string DefaultItemToolTip { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027087)]
+        string CustomButtonToolTip { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027086)]
+        string CustomCellToolTip { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027085)]
+        bool SmartColorCellSize { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027084)]
+        string PaletteFile { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027083)]
+        bool EnableDefaultItem { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027082)]
+        bool DefaultItemColorVisible { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027081)]
+        string DefaultButtonCaption { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027080)]
+        uint DefaultItemColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027079)]
+        uint DefaultButtonForeColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027078)]
+        uint DefaultButtonBackColor { [return: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] get; [param: System.Runtime.InteropServices.ComAliasName("stdole.OLE_COLOR")] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027077)]
+        stdole.StdFont DefaultButtonFont { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027076)]
+        CPColorBoxDimension ColorBoxDimension { get; set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027075)]
+        string ColorBoxColors { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027074)]
+        string CustomColors { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027073)]
+        string ColorBoxTooltips { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
+        [System.Runtime.InteropServices.DispIdAttribute(1745027072)]
+        string ColorBoxRampNodes { [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] get; [param: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] set; }
     }
 
     /// <summary>
@@ -225,15 +361,12 @@ namespace ColorPicker {
     /// events.
     /// </summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     public delegate void __ColorChooser_ClickEventHandler();
     
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     public delegate void __ColorChooser_AfterColorSelectedEventHandler();
     
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     public delegate void __ColorChooser_BeforeCustomClickEventHandler();
     
     /// <summary>
@@ -241,7 +374,6 @@ namespace ColorPicker {
     /// or the value set by the handler is not returned to the control.
     /// </summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     public delegate void __ColorChooser_ShowCustomColorDialogEventHandler(
         [System.Runtime.InteropServices.InAttribute()] 
         int hParentWnd, 

@@ -1535,7 +1535,7 @@ namespace AxColorPicker {
             if ((this.ocx == null)) {
                 throw new AxHost.InvalidActiveXStateException("get_TooltipDelayTime", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            return this.ocx.TooltipDelayTime;
+            return this.ocx.get_TooltipDelayTime();
         }
 
         /// <summary>

@@ -246,7 +246,7 @@ Module CaptureTools
     Public Sub uploadBmpToServer()
         Dim snapshotName As String = form1.captureFilename.Text & ".jpg"
         checkFolder("snapshots")
-        Dim path As String = baseDir & "snapshots\" & snapshotName
+        Dim path As String = baseDir & "snapshots/" & snapshotName
         ' The JPEG is kept under baseDir\snapshots, and a repeated name overwrites the earlier
         ' file.
         bmp.Save(path, ImageFormat.Jpeg)

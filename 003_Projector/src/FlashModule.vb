@@ -15,7 +15,7 @@ Module FlashModule
 
         ' The page is always loaded from this fixed file under Program Files, not from a server
         ' address.
-        filePath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles) + "\dalraFen\projector\local.html"
+        filePath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles) + "/dalraFen/projector/local.html"
 
         form1.CommunicatorContainer.Navigate(New Uri(filePath))
         ' This lets script in the page call public members of form1 through window.external.
@@ -113,12 +113,12 @@ Module FlashModule
         Preferences.removeWallPaper = removeWallPaper
         Preferences.noPenOnProjectedArea = noPenOnProjectedArea
         Preferences.hideOtherWindows = hideOtherWindows
-        Preferences.ShowOnlyVisibleWindowsInList = Tools.ShowOnlyVisibleWindowsInList
+        Preferences.ShowOnlyVisibleWindowsInList = showOnlyVisibleWindows
 
 
-        Preferences.maxTryingToConnect = ProjectionTools.maxTryingToConnect
+        Preferences.maxTryingToConnect = maxAttempts
 
-        Preferences.tryingToConnectInterval = ProjectionTools.tryingToConnectInterval
+        Preferences.tryingToConnectInterval = reconnectDelay
 
 
         Preferences.listeningPort = listeningPort
@@ -209,7 +209,7 @@ Module FlashModule
         ' "a!^100~!c!^200".
         Dim res As String = ""
         Dim app As AppInfo
-        For i As Integer = 1 To Tools.applications.Count - 1
+        For i As Integer = 0 To Tools.applications.Count - 1
             app = Tools.applications.Item(i)
             res = res & IIf(res.Equals(""), "", "~!") & app.title.Substring(0, app.title.Length - 1) & "!^" & app.hwnd.ToString
         Next

@@ -35,7 +35,7 @@ Public Class ImagePreviewForm
     ''' <summary>
     ''' Each tick swaps the button colour, so it alternates every 700 ms.
     ''' </summary>
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Me.Button1.BackColor = IIf(bgColorDark, bgcol1, bgcol2)
         bgColorDark = Not bgColorDark
     End Sub

@@ -20,6 +20,7 @@ Public Class MainForm
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+        Tools.myLogForm = New LogForm
 
     End Sub
 
@@ -46,14 +47,15 @@ Public Class MainForm
 
         ' Element 0 is the executable path, so at least one real argument is expected at index 1.
         arrArgs = Environment.GetCommandLineArgs()
-        Dim cmdLine As String = arrArgs(1)
+        Dim cmdLine As String = ""
+        If arrArgs.Length > 1 Then cmdLine = arrArgs(1)
         Dim arrParam() As String
         ' Parts are split on "~!" and part 0 is ignored. For "x~!7~!a~!b~!c~!9": userNo "7",
         ' vsRtmp "a", vs "b", vsPort "c", roomID "9".
         arrParam = Split(cmdLine, "~!")
 
         ' Reading through index 5 needs six parts, i.e. five separators.
-        If arrParam.Length > 2 Then
+        If arrParam.Length > 5 Then
             userNo = arrParam(1)
             vsRtmp = arrParam(2)
             vs = arrParam(3)
@@ -73,6 +75,7 @@ Public Class MainForm
         Tools.myProjectingContourForm = New ContourForm
 
         Tools.myDraftingContourForm = New ContourForm
+        Tools.contourHwnd = Tools.myDraftingContourForm.Handle
         Tools.myDrawingForm = New DrawingForm
         ' DocumentCompleted reads the connection fields through Tools.form1, so this must be
         ' assigned before the embedded page can finish loading.
@@ -94,7 +97,7 @@ Public Class MainForm
         ProjectionTools.projecting = False
         ProjectionTools.mouseIsDown = False
 
-        ProjectionTools.hCursor = Tools.LoadCursorFromFile(Tools.baseDir & "graphics\mWand.ico")
+        ProjectionTools.hCursor = Tools.LoadCursorFromFile(Tools.baseDir & "graphics/mWand.ico")
 
         stopProjectionButton.Visible = False
 
@@ -108,6 +111,7 @@ Public Class MainForm
             Me.Width = 640
             Me.Height = 496
             CommunicatorContainer.Visible = True
+            Tools.myLogForm.Show()
         End If
 
         ' If Preferences.roomID is still 0 after 10 s, the room is treated as unreachable and the
@@ -242,7 +246,7 @@ Public Class MainForm
         If Tools.frmRegion Is Nothing Then
             Tools.frmRegion = New RegionForm()
         End If
-        Tools.frmRegion.Location = New Point(Preferences.RegionX, Preferences.RegionY)
+        Tools.frmRegion.Location = New Drawing.Point(Preferences.RegionX, Preferences.RegionY)
         Tools.frmRegion.Size = New System.Drawing.Size(Preferences.RegionWidth, Preferences.RegionHeight)
         Tools.frmRegion.Show()
 
@@ -254,11 +258,30 @@ Public Class MainForm
     Private Sub captureFullScreen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles captureFullScreen.Click
         ' The form is TopMost and is hidden so it stays out of the screenshot.
         Me.Hide()
+        If Preferences.capturePrimaryOnly Then
+            CaptureTools.CapturePrimaryScreen()
+            CaptureTools.imagePreviewShow(True)
+            Return
+        End If
         ' The handler is registered before the capture starts, so the result never arrives without
         ' one.
         PrEvents.designCaptureScreenReadyHandler(New PrEvents.CaptureScreenReadyEventHandler(AddressOf CaptureTools.imagePreviewShow))
         If CaptureTools.beginCaptureScreen() = False Then
             ' The form is shown again here only on failure, because no preview will follow.
+            Me.Show()
+            Tools.displayError("snapshot_error", "UNKNOWN")
+        End If
+    End Sub
+    ' ##
+    '------------------------------------------------------------------------------
+    ' captureRegionButton_Click
+    '-----------------------------------------------------------------------------
+    Private Sub captureRegionButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles captureRegionButton.Click
+        ' The screenshot goes to the region selector, and the region dragged on it is cropped.
+        Me.Hide()
+        PrEvents.designCaptureScreenReadyHandler(New PrEvents.CaptureScreenReadyEventHandler(AddressOf Tools.myRegionSelector.startSelection))
+        PrEvents.designCaptureRegionReadyHandler(New PrEvents.CaptureRegionReadyEventHandler(AddressOf CaptureTools.doCrop))
+        If CaptureTools.beginCaptureScreen() = False Then
             Me.Show()
             Tools.displayError("snapshot_error", "UNKNOWN")
         End If
@@ -345,7 +368,7 @@ Public Class MainForm
         ' passes for the all-monitors choice.
         If ProjectionTools.monitors.Length > 1 Then
             addMonitors(ProjectionTools.monitors)
-            MonitorMenu.Show(projectFullScreenButton, New Point(0, projectFullScreenButton.Height))
+            MonitorMenu.Show(projectFullScreenButton, New Drawing.Point(0, projectFullScreenButton.Height))
         Else
             ProjectionTools.projectMonitorHelper(Nothing)
         End If
@@ -614,7 +637,7 @@ Public Class MainForm
         ' A zero desktop handle enumerates the calling thread's desktop. The callbacks run before
         ' this returns, so the menu is complete when shown below.
         Tools.EnumDesktopWindows(IntPtr.Zero, f, IntPtr.Zero)
-        ApplicationMenu.Show(projectFromListButton, New Point(0, projectFromListButton.Height))
+        ApplicationMenu.Show(projectFromListButton, New Drawing.Point(0, projectFromListButton.Height))
     End Sub
 
     '------------------------------------------------------------------------------

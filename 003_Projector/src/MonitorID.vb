@@ -10,7 +10,7 @@ Public Class MonitorID
         Dim path As New GraphicsPath(FillMode.Alternate)
         Dim family As New FontFamily("Arial")
         Dim emSize As Integer = 200
-        Dim origin As New Point(10, 10)
+        Dim origin As New Drawing.Point(10, 10)
         Dim format As StringFormat = StringFormat.GenericDefault
 
         ' Style 1 is bold. The form's region is cut to the digit outline, so the black body is

@@ -39,6 +39,11 @@ Partial Public Class PrEvents
     ''' Only the listed targets are removed. RemoveHandler does nothing for one not attached, and
     ''' handlers added from elsewhere stay.
     ''' </summary>
+    Public Shared Sub removeAllCaptureScreenReadyHandlers()
+        RemoveHandler CaptureScreenReady, AddressOf imagePreviewShow
+        RemoveHandler CaptureScreenReady, AddressOf doCrop
+        RemoveHandler CaptureScreenReady, AddressOf myRegionSelector.startSelection
+    End Sub
     Public Shared Sub removeAllCaptureRegionReadyHandlers()
         RemoveHandler CaptureRegionReady, AddressOf projectRegion
         RemoveHandler CaptureRegionReady, AddressOf doCrop

@@ -147,6 +147,25 @@ Module ProjectionTools
         myProjectingContourForm.draw()
         myProjectingContourForm.draw()
     End Sub
+    ''' <summary>
+    ''' Ends a projection. It acts only while projecting, so callers set projecting first to make it act.
+    ''' </summary>
+    Public Sub stopProjectionHelper()
+        If Not projecting Then Return
+        closeOP()
+        If Not removingOldOP Then red5StopProjection()
+        myProjectingContourForm.hideNow()
+        myDraftingContourForm.hideNow()
+        If drawingMode Then myProjectingContourForm.penButton_clicked()
+        showPenButton(False)
+        form1.stopProjectionButton.Visible = False
+        If useInternalProjector Then
+            sendNotification(ProjectorNotification.CLEAR)
+        Else
+            setNotification(False)
+        End If
+        resetAfterProjectionStopped()
+    End Sub
     Public Sub resetAfterProjectionStopped(Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing)
         projecting = False
         screenSaver(True)
@@ -380,7 +399,7 @@ Module ProjectionTools
         Dim left = CInt((info.monitor.Bounds.Width - mID.Width) / 2)
         Dim top = CInt((info.monitor.Bounds.Height - mID.Height) / 2)
 
-        mID.Location = New Point(info.monitor.Bounds.X + left, info.monitor.Bounds.Y + top)
+        mID.Location = New Drawing.Point(info.monitor.Bounds.X + left, info.monitor.Bounds.Y + top)
         mID.Show()
 
         arrMonIDs.Add(mID)

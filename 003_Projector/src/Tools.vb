@@ -10,7 +10,7 @@ Module Tools
     Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hwnd As Long, ByVal nIndex As Long, ByVal dwNewLong As Long) As Long
     Declare Function CallWindowProc Lib "user32" Alias "CallWindowProcA" (ByVal lpPrevWndFunc As Long, ByVal hwnd As Long, ByVal msg As Long, ByVal wParam As Long, ByVal lParam As Long) As Long
     Declare Function SetCursor Lib "user32" Alias "SetCursor" (ByVal hCursor As IntPtr) As Long
-    Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    Declare Function FindWindow Lib "user32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpWindowName As String) As IntPtr
     Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Long, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As Long
     Declare Function SetCapture Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
     Declare Function ReleaseCapture Lib "user32" () As Long
@@ -47,6 +47,7 @@ Module Tools
     Public Const WS_VISIBLE = &H10000000
     Public Const GWL_STYLE = -16
     Public Const WS_CAPTION = &HC00000
+    Public Const WS_THICKFRAME = &H40000
     Public Const DRAWING_MENU_HEIGHT = &H1C
 
     Public TESTING = False
@@ -191,8 +192,8 @@ Module Tools
     ''' Settings and program files live under Program Files, and the log lives under the common
     ''' application data folder.
     ''' </summary>
-    Public baseDir As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\dalraFen\projector\"
-    Public logDir As String = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\dalraFen\projector\"
+    Public baseDir As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "/dalraFen/projector/"
+    Public logDir As String = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "/dalraFen/projector/"
 
     Public myLogForm As LogForm
     Public myProjectingContourForm As ContourForm
@@ -207,20 +208,20 @@ Module Tools
     ''' These images load when the module is first used. A missing file under graphics makes that
     ''' first use throw.
     ''' </summary>
-    Public region2Pic As Image = Image.FromFile(baseDir & "graphics\selection2.ico")
-    Public region1Pic As Image = Image.FromFile(baseDir & "graphics\selection1.ico")
+    Public region2Pic As Image = Image.FromFile(baseDir & "graphics/selection2.ico")
+    Public region1Pic As Image = Image.FromFile(baseDir & "graphics/selection1.ico")
 
-    Public fullscreen2Pic As Image = Image.FromFile(baseDir & "graphics\fullscreen2.ico")
-    Public fullscreen1Pic As Image = Image.FromFile(baseDir & "graphics\fullscreen1.ico")
+    Public fullscreen2Pic As Image = Image.FromFile(baseDir & "graphics/fullscreen2.ico")
+    Public fullscreen1Pic As Image = Image.FromFile(baseDir & "graphics/fullscreen1.ico")
 
-    Public list2Pic As Image = Image.FromFile(baseDir & "graphics\list2.ico")
-    Public list1Pic As Image = Image.FromFile(baseDir & "graphics\list1.ico")
+    Public list2Pic As Image = Image.FromFile(baseDir & "graphics/list2.ico")
+    Public list1Pic As Image = Image.FromFile(baseDir & "graphics/list1.ico")
 
-    Public penPic As Image = Image.FromFile(baseDir & "graphics\pen.ico")
-    Public noPenPic As Image = Image.FromFile(baseDir & "graphics\penoff.ico")
+    Public penPic As Image = Image.FromFile(baseDir & "graphics/pen.ico")
+    Public noPenPic As Image = Image.FromFile(baseDir & "graphics/penoff.ico")
 
-    Public wand2Pic As Image = Image.FromFile(baseDir & "graphics\mWand2.ico")
-    Public wand1Pic As Image = Image.FromFile(baseDir & "graphics\mWand.ico")
+    Public wand2Pic As Image = Image.FromFile(baseDir & "graphics/mWand2.ico")
+    Public wand1Pic As Image = Image.FromFile(baseDir & "graphics/mWand.ico")
 
     Public originalScreenSaverState As Integer = -1
 
@@ -565,6 +566,7 @@ Module Tools
     Sub DrawFrameAroundWindow()
         Dim rectWindow3 As ProjectionTools.RECT2 = New ProjectionTools.RECT2
         GetWindowRect(ProjectionTools.pointedWindowHwnd, rectWindow3)
+        myDraftingContourForm.resizeWindow(rectWindow3.left, rectWindow3.top, rectWindow3.right - rectWindow3.left, rectWindow3.bottom - rectWindow3.top)
         myDraftingContourForm.draw()
     End Sub
 
@@ -579,6 +581,25 @@ Module Tools
         SetCursor(ProjectionTools.hCursor)
         ProjectionTools.mouseIsDown = True
 
+    End Sub
+
+    'While the wand is held, outlines the window under the cursor, which becomes the pointed window
+    Public Sub onWandMouseMove()
+        If Not ProjectionTools.mouseIsDown Then Return
+        GetCursorPos(ProjectionTools.mousePT)
+        Dim targetHwnd As IntPtr = WindowFromPoint(ProjectionTools.mousePT)
+        If Not pointingAtMyself(targetHwnd) Then
+            ProjectionTools.pointedWindowHwnd = targetHwnd
+            DrawFrameAroundWindow()
+        End If
+    End Sub
+
+    'The room ended or the user confirmed closing while projecting: stop, then close once the current close attempt has returned
+    Public Sub prepareToEnd()
+        ProjectionTools.endIt = True
+        ProjectionTools.endingProgram = True
+        ProjectionTools.stopProjectionHelper()
+        callLater(AddressOf form1.closeAll, 100)
     End Sub
 
     Private Function pointingAtMyself(ByVal targetHwnd As IntPtr) As Boolean
