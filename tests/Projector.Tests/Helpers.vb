@@ -35,6 +35,8 @@ Friend Class Session
         Tools.myRegionSelector.init()
         ProjectionTools.monitors = Screen.AllScreens.Select(Function(s, i) New MonitorInfo(s, i + 1)).ToArray()
         FlashModule.alreadyNotified = False
+        ProjectionTools.endIt = False
+        ProjectionTools.mouseIsDown = False
         form.Show()
         FlashModule.sendProjectionSettings(False, False, False, False, False, 3, 1000, 5900, False, False, 16, False, False, 5901)
         FlashModule.sendRoomSettings(7, CInt(ROOM), "Math", "127.0.0.1", "127.0.0.1", True, 80, False, 100, 100, 400, 300, 200, 150, 1280, 1024)
@@ -70,6 +72,7 @@ Friend Class Session
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        pump(200)
         dialogs.Stop()
         ProjectionTools.closeOP()
         ProjectionTools.projecting = False
@@ -79,7 +82,6 @@ Friend Class Session
         Next
         Tools.frmRegion = Nothing
         Tools.mySettingsCapt = Nothing
-        pump(200)
     End Sub
 End Class
 
