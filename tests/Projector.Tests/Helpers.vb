@@ -75,6 +75,8 @@ Friend Class Session
         pump(200)
         dialogs.Stop()
         ProjectionTools.closeOP()
+        PrEvents.removeAllCaptureScreenReadyHandlers()
+        PrEvents.removeAllCaptureRegionReadyHandlers()
         ProjectionTools.projecting = False
         Tools.drawingMode = False
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
@@ -89,7 +91,9 @@ End Class
 Friend Module Engine
     Public ReadOnly logFile As String = Tools.baseDir & "MidaTroEngine.log"
 
+    ' Ends any engine left from before, then empties its log
     Public Sub clear()
+        Process.Start(New ProcessStartInfo("pkill", "-f MidaTroEngine.exe") With {.UseShellExecute = False}).WaitForExit()
         IO.File.Delete(logFile)
     End Sub
 

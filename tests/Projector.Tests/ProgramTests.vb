@@ -47,7 +47,7 @@ Public Class ProgramTests
         Using room As New Program("LiveRoom.exe", Program.LAUNCH)
             room.calls(Program.PROJECTION_SETTINGS, Program.ROOM_SETTINGS, "wait 500", "projectMonitor_ -1")
             Assert.Equal("0;1;1;1;0;5900;5901;1234;3;-1", Engine.fieldsAfterHandles(Engine.waitFor("start ")))
-            Engine.clear()
+            IO.File.Delete(Engine.logFile)
             room.calls("projectionStarted_", "projectMonitor_ 2")
             Assert.NotNull(Engine.waitFor("message 16"))
             Dim second As Rectangle = Screen.AllScreens(1).Bounds

@@ -63,6 +63,10 @@ Public Class ProjectionTests
             target.Show()
             Session.pump(300)
             Session.mouse(s.form.projectWand, "OnMouseDown")
+            Cursor.Position = New Drawing.Point(s.form.Left + 20, s.form.Top + 20)
+            Session.pump(200)
+            Tools.MyWndProc(Message.Create(Tools.myHwnd, Tools.WM_MOUSEMOVE, IntPtr.Zero, IntPtr.Zero))
+            Assert.NotEqual(s.form.Handle, ProjectionTools.pointedWindowHwnd)
             Cursor.Position = New Drawing.Point(700, 600)
             Session.pump(200)
             Tools.MyWndProc(Message.Create(Tools.myHwnd, Tools.WM_MOUSEMOVE, IntPtr.Zero, IntPtr.Zero))
@@ -100,6 +104,14 @@ Public Class ProjectionTests
         Assert.Equal(ProjectionTools.projectedAreaTitle, s.form.notificationLabel.Text)
         Tools.MyWndProc(Message.Create(Tools.myHwnd, Tools.WM_USER + 8, IntPtr.Zero, IntPtr.Zero))
         Assert.False(ProjectionTools.driverIsBeingUsed)
+    End Sub
+
+    <Fact>
+    Public Sub TheProjectionSettingsFromThePageReachTheEngine()
+        s.form.sendProjectionSettings_(False, True, False, True, True, 7, 900, 6000, False, True, 24, False, False, 6001)
+        Assert.Equal({"True", "7", "900"}, {Preferences.ShowOnlyVisibleWindowsInList.ToString(), Preferences.maxTryingToConnect.ToString(), Preferences.tryingToConnectInterval.ToString()})
+        s.form.projectMonitor_(1)
+        Assert.Equal("1;1;0;1;1;6000;6001;1234;1;1;1", startFields())
     End Sub
 
     <Fact>

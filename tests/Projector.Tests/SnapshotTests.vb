@@ -25,7 +25,7 @@ Public Class SnapshotTests
 
     <Fact>
     Public Sub AFullScreenCaptureShowsItsThumbnailAndTheFullSizePreview()
-        Clipboard.SetImage(picture(300, 200))
+        Clipboard.SetDataObject(New DataObject(picture(300, 200)))
         s.form.captureFullScreen.PerformClick()
         Session.pump(1500)
         Assert.True(s.form.Visible)
@@ -35,13 +35,16 @@ Public Class SnapshotTests
         Session.mouse(s.form.thumbnail, "OnClick")
         Dim preview = Application.OpenForms.OfType(Of ImagePreviewForm)().Single()
         Assert.Equal(New Size(300, 200), preview.imagePreviewBox.Image.Size)
+        Session.pump(800)
+        Assert.Equal(Color.FromArgb(255, 192, 128), preview.Button1.BackColor)
     End Sub
 
     <Fact>
-    Public Sub TheDraggedRegionIsCroppedFromTheScreenshot()
-        CaptureTools.bmp = picture(300, 200)
-        PrEvents.designCaptureRegionReadyHandler(New PrEvents.CaptureRegionReadyEventHandler(AddressOf CaptureTools.doCrop))
-        Tools.myRegionSelector.startSelection(True)
+    Public Sub ACapturedRegionIsCroppedFromTheScreenshot()
+        Clipboard.SetDataObject(New DataObject(picture(300, 200)))
+        s.form.captureRegionButton.PerformClick()
+        Session.pump(1500)
+        Assert.True(Tools.myRegionSelector.Visible)
         Session.mouse(Tools.myRegionSelector.image, "OnMouseDown", 60, 40)
         Session.mouse(Tools.myRegionSelector.image, "OnMouseUp", 40, 30)
         Assert.False(Tools.myRegionSelector.Visible)
