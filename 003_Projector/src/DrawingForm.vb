@@ -7,7 +7,7 @@ Public Class DrawingForm
 
     Private strokes As Bitmap
     Private lastPoint As Drawing.Point
-    Private drawing As Boolean = False
+    Private penDown As Boolean = False
 
     Public Sub New()
         MyBase.New()
@@ -29,12 +29,12 @@ Public Class DrawingForm
     End Sub
 
     Private Sub DrawingForm_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown
-        drawing = True
+        penDown = True
         lastPoint = e.Location
     End Sub
 
     Private Sub DrawingForm_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseMove
-        If Not drawing Then Return
+        If Not penDown Then Return
         If strokes Is Nothing OrElse strokes.Size <> Me.ClientSize Then
             strokes = New Bitmap(Math.Max(1, Me.ClientSize.Width), Math.Max(1, Me.ClientSize.Height))
         End If
@@ -50,7 +50,7 @@ Public Class DrawingForm
     End Sub
 
     Private Sub DrawingForm_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseUp
-        drawing = False
+        penDown = False
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
