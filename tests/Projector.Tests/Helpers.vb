@@ -158,6 +158,14 @@ Friend Class Program
         Return If(output.IsCompleted, output.Result, "")
     End Function
 
+    ' Waits for the "Error" message box, closes it, and tells whether the program then ended
+    Public Function closesAfterTheErrorBox() As Boolean
+        Dim errorBox As IntPtr = waitForWindow("Error", 8000)
+        If errorBox = IntPtr.Zero Then Return False
+        Tools.PostMessage(errorBox, Tools.WM_CLOSE, IntPtr.Zero, IntPtr.Zero)
+        Return exited(8000)
+    End Function
+
     Public Shared Function waitForWindow(ByVal title As String, ByVal ms As Integer) As IntPtr
         Dim until As DateTime = DateTime.Now.AddMilliseconds(ms)
         Dim h As IntPtr

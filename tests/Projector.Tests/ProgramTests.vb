@@ -9,10 +9,7 @@ Public Class ProgramTests
     <InlineData("x~!7~!live~!127.0.0.1")>
     Public Sub AMissingOrShortLaunchParameterShowsCouldNotConnect(ByVal param As String)
         Using projector As New Program("Projector.exe", param)
-            Dim errorBox As IntPtr = Program.waitForWindow("Error", 8000)
-            Assert.NotEqual(IntPtr.Zero, errorBox)
-            Tools.PostMessage(errorBox, Tools.WM_CLOSE, IntPtr.Zero, IntPtr.Zero)
-            Assert.True(projector.exited(8000))
+            Assert.True(projector.closesAfterTheErrorBox())
         End Using
     End Sub
 
@@ -20,10 +17,7 @@ Public Class ProgramTests
     Public Sub NoRoomAnswerWithinTenSecondsShowsCouldNotConnectAndCloses()
         Using projector As New Program("Projector.exe", Program.LAUNCH)
             Assert.Equal(IntPtr.Zero, Program.waitForWindow("Error", 7000))
-            Dim errorBox As IntPtr = Program.waitForWindow("Error", 8000)
-            Assert.NotEqual(IntPtr.Zero, errorBox)
-            Tools.PostMessage(errorBox, Tools.WM_CLOSE, IntPtr.Zero, IntPtr.Zero)
-            Assert.True(projector.exited(8000))
+            Assert.True(projector.closesAfterTheErrorBox())
         End Using
     End Sub
 
