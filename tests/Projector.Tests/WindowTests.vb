@@ -39,6 +39,19 @@ Public Class WindowTests
     End Sub
 
     <Fact>
+    Public Sub TheTrayMenuStopsTheProjectionAndExits()
+        s.form.projectMonitor_(1)
+        Assert.NotNull(Engine.waitFor("start "))
+        s.form.projectionStarted_()
+        s.form.mnuStop.PerformClick()
+        Assert.NotNull(Engine.waitFor("message 16"))
+        Assert.False(ProjectionTools.projecting)
+        s.form.mnuExit.PerformClick()
+        Session.pump(1000)
+        Assert.True(s.form.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub TheLogGoesToItsFileAndTheLogWindow()
         Dim marker As String = "marker " & Guid.NewGuid().ToString()
         s.form.addLog_(marker)
