@@ -45,6 +45,13 @@ Friend Class Session
         pump(300)
     End Sub
 
+    ' Projects the first monitor and waits until the engine has started and the room says so
+    Public Sub projectFirstMonitor()
+        form.projectMonitor_(1)
+        Assert.NotNull(Engine.waitFor("start "))
+        form.projectionStarted_()
+    End Sub
+
     ' Answers any message box with the button named by answer, and keeps its caption
     Private Sub answerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()

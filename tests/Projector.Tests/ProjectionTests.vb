@@ -116,9 +116,7 @@ Public Class ProjectionTests
 
     <Fact>
     Public Sub TheStopButtonClosesTheEngineAndClearsTheProjection()
-        s.form.projectMonitor_(1)
-        Assert.NotNull(Engine.waitFor("start "))
-        s.form.projectionStarted_()
+        s.projectFirstMonitor()
         s.form.stopProjectionButton.PerformClick()
         Assert.NotNull(Engine.waitFor("message 16"))
         Assert.False(ProjectionTools.projecting)
@@ -138,9 +136,7 @@ Public Class ProjectionTests
 
     <Fact>
     Public Sub SomeoneElseStoppingTheProjectionIsShown()
-        s.form.projectMonitor_(1)
-        Assert.NotNull(Engine.waitFor("start "))
-        s.form.projectionStarted_()
+        s.projectFirstMonitor()
         s.form.stopProjection_(8, "Ann")
         Assert.NotNull(Engine.waitFor("message 16"))
         Assert.Equal("Ann has stopped your projection.", s.form.notificationLabel.Text)

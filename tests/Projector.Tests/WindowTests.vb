@@ -18,9 +18,7 @@ Public Class WindowTests
 
     <Fact>
     Public Sub ClosingWhileProjectingTellsThePageAndAsksFirst()
-        s.form.projectMonitor_(1)
-        Assert.NotNull(Engine.waitFor("start "))
-        s.form.projectionStarted_()
+        s.projectFirstMonitor()
 
         s.answer = "No"
         s.form.Close()
@@ -40,9 +38,7 @@ Public Class WindowTests
 
     <Fact>
     Public Sub TheTrayMenuStopsTheProjectionAndExits()
-        s.form.projectMonitor_(1)
-        Assert.NotNull(Engine.waitFor("start "))
-        s.form.projectionStarted_()
+        s.projectFirstMonitor()
         s.form.mnuStop.PerformClick()
         Assert.NotNull(Engine.waitFor("message 16"))
         Assert.False(ProjectionTools.projecting)
