@@ -135,7 +135,9 @@ Public Class MainForm
     ''' reach the base handler.
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        Tools.MyWndProc(m)
+        ' Under Mono, message 0x401 (WM_USER + 1) is also Mono's own mouse-enter notice, not another
+        ' Projector's close request, so there it goes to the base handler only.
+        If m.Msg <> Tools.WM_USER + 1 OrElse Type.GetType("Mono.Runtime") Is Nothing Then Tools.MyWndProc(m)
         MyBase.WndProc(m)
     End Sub
 

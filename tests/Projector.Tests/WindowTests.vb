@@ -17,6 +17,14 @@ Public Class WindowTests
     End Sub
 
     <Fact>
+    Public Sub MovingTheMouseOntoTheWindowLeavesItOpen()
+        Cursor.Position = s.form.PointToScreen(New Drawing.Point(20, 40))
+        Session.pump(1000)
+        Assert.False(s.form.IsDisposed)
+        Assert.True(s.form.Visible)
+    End Sub
+
+    <Fact>
     Public Sub ClosingWhileProjectingTellsThePageAndAsksFirst()
         s.projectFirstMonitor()
 
