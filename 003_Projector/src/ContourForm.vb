@@ -65,9 +65,9 @@ Public Class ContourForm
     Public Sub penButton_clicked()
         Tools.drawingMode = Not Tools.drawingMode
         If Tools.drawingMode Then
-            Tools.myDrawingForm.Bounds = Rectangle.FromLTRB(selectedRegion.left, selectedRegion.top, selectedRegion.right, selectedRegion.bottom)
+            ' The drawing form lies in front, below the strip at the top that holds the pen box
+            Tools.myDrawingForm.Bounds = Rectangle.FromLTRB(selectedRegion.left, selectedRegion.top + Tools.DRAWING_MENU_HEIGHT, selectedRegion.right, selectedRegion.bottom)
             Tools.myDrawingForm.Show()
-            Me.BringToFront()
         Else
             Tools.myDrawingForm.clear()
             Tools.myDrawingForm.Hide()

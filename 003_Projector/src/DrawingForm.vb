@@ -1,6 +1,6 @@
 ''' <summary>
-''' See-through overlay on the projected area: the user draws on it with the mouse in the room's pen
-''' colour and thickness.
+''' Overlay on the projected area, showing what lay beneath it when it appeared: the user draws on it
+''' with the mouse in the room's pen colour and thickness.
 ''' </summary>
 Public Class DrawingForm
     Inherits System.Windows.Forms.Form
@@ -17,9 +17,20 @@ Public Class DrawingForm
         Me.Text = "Drawing"
         Me.TopMost = True
         Me.Cursor = Cursors.Cross
-        Me.BackColor = Color.FromArgb(1, 255, 1)
-        Me.TransparencyKey = Me.BackColor
         Me.DoubleBuffered = True
+    End Sub
+
+    'Just before it appears, takes a picture of its area to show beneath the strokes, so that the
+    'whole area takes the mouse
+    Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
+        If value Then
+            Dim beneath As New Bitmap(Math.Max(1, Me.Width), Math.Max(1, Me.Height))
+            Using g As Graphics = Graphics.FromImage(beneath)
+                g.CopyFromScreen(Me.Location, Drawing.Point.Empty, beneath.Size)
+            End Using
+            Me.BackgroundImage = beneath
+        End If
+        MyBase.SetVisibleCore(value)
     End Sub
 
     'Wipes the drawing

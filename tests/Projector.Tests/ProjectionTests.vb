@@ -152,8 +152,13 @@ Public Class ProjectionTests
         Dim drawing As DrawingForm = Tools.myDrawingForm
         Assert.True(Tools.drawingMode)
         Assert.True(drawing.Visible)
-        Assert.Equal(Screen.AllScreens(0).Bounds, drawing.Bounds)
+        Dim area As Rectangle = Screen.AllScreens(0).Bounds
+        Assert.Equal(Rectangle.FromLTRB(area.Left, area.Top + Tools.DRAWING_MENU_HEIGHT, area.Right, area.Bottom), drawing.Bounds)
         Assert.Same(Tools.noPenPic, s.form.penButton.Image)
+        Session.pump(300)
+        Assert.Equal(drawing.Handle, Tools.WindowFromPoint(New Tools.POINT With {.x = area.Left + 100, .y = area.Top + 100}))
+        Dim pen As Drawing.Point = Tools.myProjectingContourForm.PointToScreen(Tools.myProjectingContourForm.penBox.Location + New Size(5, 5))
+        Assert.Equal(Tools.myProjectingContourForm.Handle, Tools.WindowFromPoint(New Tools.POINT With {.x = pen.X, .y = pen.Y}))
 
         Session.mouse(drawing, "OnMouseDown", 10, 10)
         Session.mouse(drawing, "OnMouseMove", 110, 10)
