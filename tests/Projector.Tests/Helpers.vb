@@ -98,9 +98,15 @@ End Class
 Friend Module Engine
     Public ReadOnly logFile As String = Tools.baseDir & "MidaTroEngine.log"
 
-    ' Ends any engine left from before, then empties its log
+    ' Closes any engine left from before through its window, waits until it is gone, then empties its log
     Public Sub clear()
-        Process.Start(New ProcessStartInfo("pkill", "-f MidaTroEngine.exe") With {.UseShellExecute = False}).WaitForExit()
+        Dim until As DateTime = DateTime.Now.AddMilliseconds(5000)
+        Dim window As IntPtr = Tools.FindWindow(Nothing, "Projector Tray Icon" & Session.ROOM)
+        While window <> IntPtr.Zero AndAlso DateTime.Now < until
+            Tools.PostMessage(window, Tools.WM_CLOSE, IntPtr.Zero, IntPtr.Zero)
+            Thread.Sleep(200)
+            window = Tools.FindWindow(Nothing, "Projector Tray Icon" & Session.ROOM)
+        End While
         IO.File.Delete(logFile)
     End Sub
 
