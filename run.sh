@@ -8,7 +8,8 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 # Where the Projector looks for its files: Program Files is "" under Mono.
 base=/dalraFen/projector
-screens='-screen 0 1280x1024x24 -screen 1 1024x768x24 +xinerama'
+# -noreset: a client that connects while Xvfb resets after the last one left cannot open the display
+screens='-screen 0 1280x1024x24 -screen 1 1024x768x24 +xinerama -noreset'
 
 gcc -shared -fPIC -o stubs/user32/libuser32.so stubs/user32/user32.c -lX11
 dotnet build Projector.slnx -v q -nologo
