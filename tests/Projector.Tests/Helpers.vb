@@ -101,12 +101,12 @@ Friend Module Engine
     ' Closes any engine left from before through its window, waits until it is gone, then empties its log
     Public Sub clear()
         Dim until As DateTime = DateTime.Now.AddMilliseconds(5000)
-        Dim window As IntPtr = Tools.FindWindow(Nothing, "Projector Tray Icon" & Session.ROOM)
-        While window <> IntPtr.Zero AndAlso DateTime.Now < until
+        Do
+            Dim window As IntPtr = Tools.FindWindow(Nothing, "Projector Tray Icon" & Session.ROOM)
+            If window = IntPtr.Zero OrElse DateTime.Now > until Then Exit Do
             Tools.PostMessage(window, Tools.WM_CLOSE, IntPtr.Zero, IntPtr.Zero)
             Thread.Sleep(200)
-            window = Tools.FindWindow(Nothing, "Projector Tray Icon" & Session.ROOM)
-        End While
+        Loop
         IO.File.Delete(logFile)
     End Sub
 
