@@ -191,7 +191,6 @@ Friend Class Program
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not p.HasExited Then p.Kill()
-        Dim engineWindow As IntPtr = Tools.FindWindow(Nothing, "Projector Tray Icon" & Session.ROOM)
-        If engineWindow <> IntPtr.Zero Then Tools.PostMessage(engineWindow, Tools.WM_CLOSE, IntPtr.Zero, IntPtr.Zero)
+        Engine.clear()
     End Sub
 End Class
