@@ -66,8 +66,10 @@ Public Class MainForm
         Else
             Tools.addLog("Could not connect to live room at start.")
             MsgBox("Could not connnect to live room. Please launch the Projector from within the room.", MsgBoxStyle.Critical, "Error")
-            ' closeAll does not leave this handler; the setup below still runs after it.
+            ' The closing handlers read the form through Tools.form1, and nothing below is set up.
+            Tools.form1 = Me
             closeAll()
+            Return
         End If
 
         ProjectionTools.checkNoOtherProjectorRunning()

@@ -146,7 +146,7 @@ Friend Class Program
 
     Public Sub New(ByVal exe As String, ByVal param As String)
         Engine.clear()
-        Dim info As New ProcessStartInfo("mono", Tools.baseDir & exe & " """ & param & """")
+        Dim info As New ProcessStartInfo("mono", Tools.baseDir & exe & If(param = "", "", " """ & param & """"))
         info.UseShellExecute = False
         info.RedirectStandardInput = True
         info.RedirectStandardOutput = True
@@ -171,12 +171,12 @@ Friend Class Program
         Return If(output.IsCompleted, output.Result, "")
     End Function
 
-    ' Waits for the "Error" message box, closes it, and tells whether the program then ended
+    ' Waits for the "Error" message box, closes it, and tells whether the program then ended without a fault
     Public Function closesAfterTheErrorBox() As Boolean
         Dim errorBox As IntPtr = waitForWindow("Error", 8000)
         If errorBox = IntPtr.Zero Then Return False
         Tools.PostMessage(errorBox, Tools.WM_CLOSE, IntPtr.Zero, IntPtr.Zero)
-        Return exited(8000)
+        Return exited(8000) AndAlso p.ExitCode = 0
     End Function
 
     Public Shared Function waitForWindow(ByVal title As String, ByVal ms As Integer) As IntPtr
