@@ -857,7 +857,7 @@ Public Class MainForm
             If Preferences.useInternalProjector Then
                 FlashModule.sendNotification("SOMEONE_STOPPED_PROJECTION")
             Else
-                Tools.setNotification(True, name + " has stopped your projection.", 0)
+                Tools.setNotification(True, name + " has stopped your projection.", Tools.NT_NOTIFYING)
             End If
         End If
     End Sub

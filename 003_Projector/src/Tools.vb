@@ -659,9 +659,9 @@ Module Tools
 
     Public Sub setNotification(ByVal showIt As Boolean, Optional ByVal text As String = "", Optional ByVal type As Integer = 1)
 
-        ' Only type 1 gets the "Showing: " prefix. The stop button is shown only with the external
+        ' Only type 0 gets the "Showing: " prefix. The stop button is shown only with the external
         ' projector and for type 0 or 2.
-        form1.notificationLabel.Text = IIf(type = 1, "Showing: ", "") & text
+        form1.notificationLabel.Text = IIf(type = NT_SHOWING, "Showing: ", "") & text
         form1.notificationLabel.Visible = showIt
         form1.stopProjectionButton.Visible = (Not Preferences.useInternalProjector And (type = 0 Or type = 2))
 

@@ -95,13 +95,13 @@ Public Class ProjectionTests
 
         s.form.projectionStarted_()
         Assert.True(ProjectionTools.projecting)
-        Assert.Equal(ProjectionTools.projectedAreaTitle, s.form.notificationLabel.Text)
+        Assert.Equal("Showing: " & ProjectionTools.projectedAreaTitle, s.form.notificationLabel.Text)
         Assert.True(Tools.myProjectingContourForm.penBox.Visible)
 
         Tools.MyWndProc(Message.Create(Tools.myHwnd, Tools.WM_USER + 6, IntPtr.Zero, IntPtr.Zero))
-        Assert.Equal("Showing: Projection suspended - window not in focus", s.form.notificationLabel.Text)
+        Assert.Equal("Projection suspended - window not in focus", s.form.notificationLabel.Text)
         Tools.MyWndProc(Message.Create(Tools.myHwnd, Tools.WM_USER + 7, IntPtr.Zero, IntPtr.Zero))
-        Assert.Equal(ProjectionTools.projectedAreaTitle, s.form.notificationLabel.Text)
+        Assert.Equal("Showing: " & ProjectionTools.projectedAreaTitle, s.form.notificationLabel.Text)
         Tools.MyWndProc(Message.Create(Tools.myHwnd, Tools.WM_USER + 8, IntPtr.Zero, IntPtr.Zero))
         Assert.False(ProjectionTools.driverIsBeingUsed)
     End Sub
