@@ -157,8 +157,8 @@ Module CaptureTools
         Try
             sourceRegion = New Rectangle(x, y, w, h)
 
-            ' A zero or inverted region makes this constructor throw, and the catch returns
-            ' without a preview.
+            ' A zero or inverted region makes this constructor throw, and the catch shows the
+            ' hidden form again with an error instead of a preview.
             b = New Bitmap(sourceRegion.Width, sourceRegion.Height, bmp.PixelFormat)
             g = Graphics.FromImage(b)
 
@@ -166,10 +166,13 @@ Module CaptureTools
 
             ' Draw the image onto the new image at 0,0
             g.DrawImage(bmp, cropRect, sourceRegion.X, sourceRegion.Y, sourceRegion.Width, sourceRegion.Height, GraphicsUnit.Pixel)
+            g.Dispose()
 
             bmp = b
             imagePreviewShow(True)
         Catch ex As Exception
+            form1.Show()
+            displayError("snapshot_error", "UNKNOWN")
             Return
         End Try
 

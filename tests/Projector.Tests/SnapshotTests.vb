@@ -54,13 +54,16 @@ Public Class SnapshotTests
     End Sub
 
     <Fact>
-    Public Sub AnEmptyRegionIsNotCropped()
-        Dim screenshot As Bitmap = picture(300, 200)
-        CaptureTools.bmp = screenshot
-        Tools.selectedRegion = New ProjectionTools.RECT2 With {.left = 50, .top = 50, .right = 50, .bottom = 80}
-        CaptureTools.doCrop(True)
-        Assert.Same(screenshot, CaptureTools.bmp)
+    Public Sub AnEmptyRegionIsNotCroppedAndTheWindowComesBackWithAnError()
+        Clipboard.SetDataObject(New DataObject(picture(300, 200)))
+        s.form.captureRegionButton.PerformClick()
+        Session.pump(1500)
+        Session.mouse(Tools.myRegionSelector.image, "OnMouseDown", 60, 40)
+        Session.mouse(Tools.myRegionSelector.image, "OnMouseUp", 60, 40)
+        Assert.Equal(New Size(300, 200), CaptureTools.bmp.Size)
         Assert.False(s.form.thumbnail.Visible)
+        Assert.True(s.form.Visible)
+        Assert.Equal({"snapshot_error"}, s.answers)
     End Sub
 
     <Fact>
