@@ -394,7 +394,7 @@ Public Class MainForm
         Dim monInfo As MonitorInfo
         Dim currentScreen As Screen
         For Each currentScreen In Screen.AllScreens
-            If Not currentScreen Is Nothing Or currentScreen.DeviceName.IndexOf("DISPLAYV1") <= 0 Then
+            If Not currentScreen Is Nothing AndAlso currentScreen.DeviceName.IndexOf("DISPLAYV1") <= 0 Then
                 monInfo = New MonitorInfo(currentScreen, idx)
                 idx += 1
                 displays.Add(monInfo)

@@ -17,5 +17,7 @@ Public Class MonitorID
         ' hidden.
         path.AddString(CStr(id), family, 1, emSize, origin, format)
         Me.Region = New Region(path)
+        path.Dispose()
+        family.Dispose()
     End Sub
 End Class

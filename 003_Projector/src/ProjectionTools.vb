@@ -42,14 +42,12 @@ Module ProjectionTools
         ' form's rect would replace it with the form's offset bounds.
         Dim isOnDraftingForm As Boolean = pointedWindowHwnd.Equals(myDraftingContourForm.Handle)
 
-        If Not isOnDraftingForm Then
-            GetWindowRect(pointedWindowHwnd, selectedRegion)
-        End If
-
         ' -1 means no monitor point. The desktop check below may set one.
         monX = -1 : monY = -1
         If Not isOnDraftingForm Then
             projectedAreaTitle = getPointedWindowTitle()
+            ' Read after the title, which may have climbed to a titled ancestor.
+            GetWindowRect(pointedWindowHwnd, selectedRegion)
             addLog("Projected area title is (" + projectedAreaTitle + ")")
             ' An untitled window leaves a null terminator in the first slot of the padded buffer.
             Select Case projectedAreaTitle.Chars(0)
@@ -139,7 +137,8 @@ Module ProjectionTools
     End Sub
     Public Sub redrawProjectingContour()
         addLog("Redrawing contour!")
-        GetWindowRect(pointedWindowHwnd, selectedRegion)
+        ' A projected region keeps its selectedRegion; the drafting form's rect is offset from it.
+        If projectingRegion() = 0 Then GetWindowRect(pointedWindowHwnd, selectedRegion)
         myProjectingContourForm.resizeWindow(selectedRegion.left, selectedRegion.top, _
                 selectedRegion.right - selectedRegion.left, selectedRegion.bottom - selectedRegion.top)
 
@@ -206,7 +205,7 @@ Module ProjectionTools
     End Sub
     Public Sub setProjectedWindowFocus(ByVal h As IntPtr)
         Dim pid As IntPtr
-        Dim tid = GetWindowThreadProcessId(pid, IntPtr.Zero)
+        Dim tid = GetWindowThreadProcessId(h, pid)
         AttachThreadInput(tid, 0, True)
         SetForegroundWindow(h)
         AttachThreadInput(tid, 0, False)
@@ -410,6 +409,7 @@ Module ProjectionTools
         For Each m In arrMonIDs
             m.Close()
         Next
+        arrMonIDs.Clear()
 
     End Sub
     Public Sub updateProjectorLocation()

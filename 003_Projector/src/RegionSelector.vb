@@ -97,7 +97,9 @@ Public Class RegionSelector
 
         Me.calculateCoordinates(e.X, e.Y)
         ' Drawn outside Paint, so any repaint wipes it; it must be redrawn on every move.
-        image.CreateGraphics.DrawRectangle(Me.myPen, Rectangle.FromLTRB(Me.X1, Me.Y1, Me.X2, Me.Y2))
+        Using g As Graphics = image.CreateGraphics
+            g.DrawRectangle(Me.myPen, Rectangle.FromLTRB(Me.X1, Me.Y1, Me.X2, Me.Y2))
+        End Using
     End Sub
 
     Private Sub image_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles image.MouseUp

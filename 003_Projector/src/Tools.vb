@@ -616,10 +616,9 @@ Module Tools
 
         If ProjectionTools.mouseIsDown And Not ProjectionTools.pointedWindowHwnd.ToInt32 = 0 Then
             PrEvents.raiseSelectedWindowReady(True)
-            ReleaseCapture()
-            ProjectionTools.mouseIsDown = False
-
         End If
+        ReleaseCapture()
+        ProjectionTools.mouseIsDown = False
 
 
     End Sub
