@@ -95,7 +95,7 @@ Public Class SnapshotTests
     End Sub
 
     <Fact>
-    Public Sub ARefusedUploadIsReportedAndCanBeRetried()
+    Public Sub ARefusedOrUnreachableUploadIsReportedAndCanBeRetried()
         Using server As New UploadServer("0")
             s.form.sendRoomSettings_(7, 42, "Math", "127.0.0.1", server.address, True, 80, False, 100, 100, 400, 300, 200, 150, 1280, 1024)
             CaptureTools.bmp = picture(300, 200)
@@ -106,6 +106,13 @@ Public Class SnapshotTests
             Assert.Equal("Upload", s.form.uploadButton.Text)
             Assert.True(CaptureTools.uploadingAvailable)
         End Using
+
+        ' Nothing listens on port 1 of this machine
+        Preferences.uploadServerIP = "127.0.0.1:1"
+        s.form.uploadButton.PerformClick()
+        Assert.Equal({"snapshot_error", "snapshot_error"}, s.answers)
+        Assert.Equal("Upload", s.form.uploadButton.Text)
+        Assert.True(CaptureTools.uploadingAvailable)
     End Sub
 
     <Fact>
