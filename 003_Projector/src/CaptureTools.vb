@@ -267,14 +267,12 @@ Module CaptureTools
         myQueryStringCollection.Add("filename", snapshotName)
         myQueryStringCollection.Add("private", IIf(form1.privateCheckbox.Checked, "1", "0"))
         myWebClient.QueryString = myQueryStringCollection
-        ' Upload the file to the server. A server that cannot be reached is reported like a refusal.
-        Dim responseArray As Byte()
+        ' Upload the file to the server. A server that cannot be reached gives no answer, which is
+        ' reported below like a refusal.
+        Dim responseArray As Byte() = {}
         Try
             responseArray = myWebClient.UploadFile(address, "POST", path)
         Catch ex As System.Net.WebException
-            resetUploadButton()
-            displayError("snapshot_error", "UPLOAD_IMAGE")
-            Return
         End Try
         Console.WriteLine("Response Received.The contents of the file uploaded are: " & vbCr & "{0}", System.Text.Encoding.ASCII.GetString(responseArray))
         Dim responseAsString As String = System.Text.Encoding.ASCII.GetString(responseArray)
