@@ -333,20 +333,20 @@ namespace ColorPicker {
         /// PreserveSig keeps the method signature exactly as declared, with no HRESULT translation,
         /// when the control fires the event.
         /// </summary>
-        [System.Runtime.InteropServices.DispIdAttribute(((int)(1)))]
+        [System.Runtime.InteropServices.DispIdAttribute(1)]
         [System.Runtime.CompilerServices.MethodImpl(MethodImplOptions.PreserveSig)]
         void Click();
-        [System.Runtime.InteropServices.DispIdAttribute(((int)(2)))]
+        [System.Runtime.InteropServices.DispIdAttribute(2)]
         [System.Runtime.CompilerServices.MethodImpl(MethodImplOptions.PreserveSig)]
         void AfterColorSelected();
-        [System.Runtime.InteropServices.DispIdAttribute(((int)(3)))]
+        [System.Runtime.InteropServices.DispIdAttribute(3)]
         [System.Runtime.CompilerServices.MethodImpl(MethodImplOptions.PreserveSig)]
         void BeforeCustomClick();
         /// <summary>
         /// hParentWnd is a 32-bit int, so a window handle must fit in 32 bits when passed; bReturn
         /// is by reference so the handler can report the dialog's outcome back to the control.
         /// </summary>
-        [System.Runtime.InteropServices.DispIdAttribute(((int)(4)))]
+        [System.Runtime.InteropServices.DispIdAttribute(4)]
         [System.Runtime.CompilerServices.MethodImpl(MethodImplOptions.PreserveSig)]
         void ShowCustomColorDialog(
                         [System.Runtime.InteropServices.InAttribute()] 

@@ -27,11 +27,11 @@ namespace ColorPicker
         /// The flag is passed by reference so a handler's change to it reaches the control after
         /// the call.
         /// </summary>
-        public void ShowCustomColorDialog(int value, ref bool handled)
+        public void ShowCustomColorDialog(int hParentWnd, ref bool bReturn)
         {
             if (this.m_ShowCustomColorDialogDelegate != null)
             {
-                this.m_ShowCustomColorDialogDelegate(value, ref handled);
+                this.m_ShowCustomColorDialogDelegate(hParentWnd, ref bReturn);
             }
         }
 
@@ -93,15 +93,12 @@ namespace ColorPicker
         /// </summary>
         private void Init()
         {
-            UCOMIConnectionPoint ppCP = null;
-
             // The interface ID of the control's event source interface, as passed to
             // FindConnectionPoint.
             Guid riid = new Guid(new byte[] { 0xee, 0x8f, 0x70, 250, 0x42, 0x10, 0x4c, 0x42, 0x85, 0x68, 0xff, 0x10, 200, 0xf4, 0xae, 0x33 });
 
             // Get the ConnectionPoint for the events we want to receive.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out ppCP);
-            this.m_ConnectionPoint = (UCOMIConnectionPoint) ppCP;
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out this.m_ConnectionPoint);
             // A fresh list goes with the fresh connection point, so stale helpers from before a
             // release are never reused.
             this.m_aEventSinkHelpers = new ArrayList();
@@ -388,8 +385,8 @@ namespace ColorPicker
     public enum CPColorBoxDimension
     {
         /// <summary>
-        /// Each value equals the side length of the colour box grid, for example cc16x16 = 0x10 =
-        /// 16 cells per side.
+        /// Each value equals the side length of the colour box grid, for example cc16x16 = 16 cells
+        /// per side.
         /// </summary>
         cc4x4 = 4,
         cc5x5 = 5,
@@ -403,7 +400,7 @@ namespace ColorPicker
         cc13x13 = 13,
         cc14x14 = 14,
         cc15x15 = 15,
-        cc16x16 = 0x10
+        cc16x16 = 16
     }
 
     [Guid("323683DE-17C8-41B5-8B8A-9DAC26D6800E")]
