@@ -77,7 +77,7 @@ namespace AxColorPicker {
                 }
                 // Converts the control's OLE color to a System.Drawing.Color; the setter performs
                 // the reverse conversion.
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.IndicatorBackColor)));
+                return GetColorFromOleColor(this.ocx.IndicatorBackColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -95,7 +95,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("Value", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.Value)));
+                return GetColorFromOleColor(this.ocx.Value);
             }
             set {
                 if ((this.ocx == null)) {
@@ -113,7 +113,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("Color", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.Color)));
+                return GetColorFromOleColor(this.ocx.Color);
             }
             set {
                 if ((this.ocx == null)) {
@@ -169,7 +169,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("IndicatorBorderColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.IndicatorBorderColor)));
+                return GetColorFromOleColor(this.ocx.IndicatorBorderColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -208,7 +208,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("IndicatorMouseIcon", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Image)(GetPictureFromIPicture(this.ocx.IndicatorMouseIcon)));
+                return GetPictureFromIPicture(this.ocx.IndicatorMouseIcon);
             }
             set {
                 if ((this.ocx == null)) {
@@ -226,7 +226,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("IndicatorPicture", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Image)(GetPictureFromIPicture(this.ocx.IndicatorPicture)));
+                return GetPictureFromIPicture(this.ocx.IndicatorPicture);
             }
             set {
                 if ((this.ocx == null)) {
@@ -329,7 +329,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("IndicatorIcon", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Image)(GetPictureFromIPicture(this.ocx.IndicatorIcon)));
+                return GetPictureFromIPicture(this.ocx.IndicatorIcon);
             }
             set {
                 if ((this.ocx == null)) {
@@ -367,7 +367,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("CaptionFont", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Font)(GetFontFromIFont(this.ocx.CaptionFont)));
+                return GetFontFromIFont(this.ocx.CaptionFont);
             }
             set {
                 if ((this.ocx == null)) {
@@ -385,7 +385,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("CaptionColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.CaptionColor)));
+                return GetColorFromOleColor(this.ocx.CaptionColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -454,7 +454,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("TooltipBackColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.TooltipBackColor)));
+                return GetColorFromOleColor(this.ocx.TooltipBackColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -472,7 +472,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("TooltipForeColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.TooltipForeColor)));
+                return GetColorFromOleColor(this.ocx.TooltipForeColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -524,7 +524,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("ShadowColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.ShadowColor)));
+                return GetColorFromOleColor(this.ocx.ShadowColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -627,7 +627,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("PopupBackColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.PopupBackColor)));
+                return GetColorFromOleColor(this.ocx.PopupBackColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -696,7 +696,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("HighLightColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.HighLightColor)));
+                return GetColorFromOleColor(this.ocx.HighLightColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -731,7 +731,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("HighLightMouseIcon", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Image)(GetPictureFromIPicture(this.ocx.HighLightMouseIcon)));
+                return GetPictureFromIPicture(this.ocx.HighLightMouseIcon);
             }
             set {
                 if ((this.ocx == null)) {
@@ -817,7 +817,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("CustomFont", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Font)(GetFontFromIFont(this.ocx.CustomFont)));
+                return GetFontFromIFont(this.ocx.CustomFont);
             }
             set {
                 if ((this.ocx == null)) {
@@ -852,7 +852,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("CustomBackColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.CustomBackColor)));
+                return GetColorFromOleColor(this.ocx.CustomBackColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -870,7 +870,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("CustomForeColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.CustomForeColor)));
+                return GetColorFromOleColor(this.ocx.CustomForeColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -942,7 +942,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("CustomButtonIcon", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Image)(GetPictureFromIPicture(this.ocx.CustomButtonIcon)));
+                return GetPictureFromIPicture(this.ocx.CustomButtonIcon);
             }
             set {
                 if ((this.ocx == null)) {
@@ -1096,7 +1096,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("DefaultItemColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.DefaultItemColor)));
+                return GetColorFromOleColor(this.ocx.DefaultItemColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -1114,7 +1114,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("DefaultButtonForeColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.DefaultButtonForeColor)));
+                return GetColorFromOleColor(this.ocx.DefaultButtonForeColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -1132,7 +1132,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("DefaultButtonBackColor", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.DefaultButtonBackColor)));
+                return GetColorFromOleColor(this.ocx.DefaultButtonBackColor);
             }
             set {
                 if ((this.ocx == null)) {
@@ -1150,7 +1150,7 @@ namespace AxColorPicker {
                 if ((this.ocx == null)) {
                     throw new AxHost.InvalidActiveXStateException("DefaultButtonFont", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Font)(GetFontFromIFont(this.ocx.DefaultButtonFont)));
+                return GetFontFromIFont(this.ocx.DefaultButtonFont);
             }
             set {
                 if ((this.ocx == null)) {
@@ -1376,7 +1376,7 @@ namespace AxColorPicker {
             if ((this.ocx == null)) {
                 throw new AxHost.InvalidActiveXStateException("GetColorDlgCustomColor", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.GetColorDlgCustomColor(nIndex))));
+            return GetColorFromOleColor(this.ocx.GetColorDlgCustomColor(nIndex));
         }
         
         /// <summary>
