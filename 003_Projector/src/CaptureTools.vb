@@ -118,8 +118,8 @@ Module CaptureTools
         fh = GetDeviceCaps(dc, 10)
         bmap = CreateCompatibleBitmap(dc, fw, fh)
         bmapold = SelectObject(memdc, bmap)
-        ' &HCC0020 is SRCCOPY, a plain copy of the screen pixels.
-        retval = BitBlt(memdc, 0, 0, fw, fh, dc, 0, 0, &HCC0020)
+        ' A plain copy of the screen pixels.
+        retval = BitBlt(memdc, 0, 0, fw, fh, dc, 0, 0, SRCCOPY)
 
         ' The bitmap is selected back out of the memory DC before the DCs are deleted and before
         ' it is wrapped in a Bitmap.

@@ -726,12 +726,11 @@ Public Class MainForm
         Dim winHeight, winWidth As Integer
         ' Windows are collected only while Tools.applications exists.
         If Tools.applications Is Nothing = False Then
-            ' -16 is GWL_STYLE, &H10000000 is WS_VISIBLE and &HC00000 is WS_CAPTION. Unlike
-            ' addWindowToList, a sizing frame alone does not qualify a window here.
-            winStyle = Tools.GetWindowLong(hwnd, -16)
+            ' Unlike addWindowToList, a sizing frame alone does not qualify a window here.
+            winStyle = Tools.GetWindowLong(hwnd, Tools.GWL_STYLE)
 
             ' get NEW version of GetWindowLong
-            If ((winStyle And &H10000000L) <> 0) And ((winStyle And &HC00000L) <> 0) Then
+            If ((winStyle And Tools.WS_VISIBLE) <> 0) And ((winStyle And Tools.WS_CAPTION) <> 0) Then
 
                 If Preferences.ShowOnlyVisibleWindowsInList = False Or Tools.IsIconic(hwnd) = False Then
                     ' Only show windows that are visible, have a frame almost all windows, and are not minimized
@@ -781,11 +780,11 @@ Public Class MainForm
             If Preferences.useInternalProjector Then
                 FlashModule.sendNotification("SHOWING_WINDOW")
             Else
-                Tools.setNotification(True, "Showing window...", 1)
+                Tools.setNotification(True, "Showing window...", Tools.NT_NOTIFYING)
             End If
-            ' 9 is SW_RESTORE. Projection waits 4000 ms so the restored window has time to appear
-            ' before it is projected.
-            Tools.ShowWindow(hwnd, 9)
+            ' Projection waits 4000 ms so the restored window has time to appear before it is
+            ' projected.
+            Tools.ShowWindow(hwnd, Tools.SW_RESTORE)
 
             Tools.callLater(AddressOf ProjectionTools.projectPointedWindow_helper, 4000)
 

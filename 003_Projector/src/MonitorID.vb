@@ -13,9 +13,8 @@ Public Class MonitorID
         Dim origin As New Drawing.Point(10, 10)
         Dim format As StringFormat = StringFormat.GenericDefault
 
-        ' Style 1 is bold. The form's region is cut to the digit outline, so the black body is
-        ' hidden.
-        path.AddString(CStr(id), family, 1, emSize, origin, format)
+        ' The form's region is cut to the digit outline, so the black body is hidden.
+        path.AddString(CStr(id), family, FontStyle.Bold, emSize, origin, format)
         Me.Region = New Region(path)
         path.Dispose()
         family.Dispose()

@@ -116,13 +116,13 @@ Module ProjectionTools
         Else
             updateProjectorLocation()
 
-            setNotification(True, "Connecting...", 2)
+            setNotification(True, "Connecting...", NT_CONNECTING)
             onInitProjection()
         End If
         myProjectingContourForm.resizeWindow(selectedRegion.left, selectedRegion.top, _
                 selectedRegion.right - selectedRegion.left, selectedRegion.bottom - selectedRegion.top)
 
-        myProjectingContourForm.resetPen(1)
+        myProjectingContourForm.resetPen(CONTOUR_PROJECTING)
         myProjectingContourForm.draw()
         myProjectingContourForm.draw()
 
@@ -142,7 +142,7 @@ Module ProjectionTools
         myProjectingContourForm.resizeWindow(selectedRegion.left, selectedRegion.top, _
                 selectedRegion.right - selectedRegion.left, selectedRegion.bottom - selectedRegion.top)
 
-        myProjectingContourForm.resetPen(1)
+        myProjectingContourForm.resetPen(CONTOUR_PROJECTING)
         myProjectingContourForm.draw()
         myProjectingContourForm.draw()
     End Sub
@@ -194,11 +194,11 @@ Module ProjectionTools
         Return tempString
     End Function
     Private Sub handleWhenPointedWindowIsDesktop()
-        ' GW_HWNDNEXT (2) gives zero when nothing lies below in the z-order. The monitor under the
-        ' mouse is then projected in mode 1 (PRFS_MONITOR).
-        If GetNextWindow(pointedWindowHwnd, 2).Equals(IntPtr.Zero) Then
+        ' GW_HWNDNEXT gives zero when nothing lies below in the z-order. The monitor under the
+        ' mouse is then projected.
+        If GetNextWindow(pointedWindowHwnd, GW_HWNDNEXT).Equals(IntPtr.Zero) Then
             projectedAreaTitle = "Desktop"
-            projectFS = 1
+            projectFS = PRFS_MONITOR
             monX = mousePT.x
             monY = mousePT.y
         End If
@@ -211,11 +211,11 @@ Module ProjectionTools
         AttachThreadInput(tid, 0, False)
     End Sub
     Public Sub testAnotherOP()
-        ' These flags are raised only while 16 (WM_CLOSE) is tried and are always cleared
+        ' These flags are raised only while WM_CLOSE is tried and are always cleared
         ' afterwards.
         projecting = True
         removingOldOP = True
-        If sendMsgToOP(16, 0) Then stopProjectionHelper()
+        If sendMsgToOP(WM_CLOSE, 0) Then stopProjectionHelper()
         projecting = False
         removingOldOP = False
     End Sub
@@ -289,7 +289,7 @@ Module ProjectionTools
         If useInternalProjector Then
             sendNotification("PROJECTED_AREA_TITLE")
         Else
-            setNotification(True, projectedAreaTitle, 0)
+            setNotification(True, projectedAreaTitle, NT_SHOWING)
         End If
 
         red5ReprojectingWindow_Resume()
@@ -327,18 +327,18 @@ Module ProjectionTools
             If useInternalProjector Then
                 sendNotification("STOPPING")
             Else
-                setNotification(True, "Stopping...", 1)
+                setNotification(True, "Stopping...", NT_NOTIFYING)
             End If
         End If
         projecting = True
         stopProjectionHelper()
     End Sub
     Public Sub closeOP(Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing)
-        sendMsgToOP(16, 0)
+        sendMsgToOP(WM_CLOSE, 0)
     End Sub
     Public Sub tryToStopProjection(Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing)
         ' If the engine window is already gone, local state is stopped directly.
-        If Not sendMsgToOP(16) Then
+        If Not sendMsgToOP(WM_CLOSE) Then
             addLog("closing op: send message to OP did not work.")
             stopProjectionHelper()
         End If
@@ -351,7 +351,7 @@ Module ProjectionTools
         If useInternalProjector Then
             sendNotification("CLEAR")
         Else
-            setNotification(False, "", 1)
+            setNotification(False, "", NT_NOTIFYING)
         End If
         red5ReprojectingWindow_Pause()
         ' 1500 ms after pausing, the current area is resent or the engine is restarted.
@@ -365,7 +365,7 @@ Module ProjectionTools
         ' Only window mode has a handle to bring forward.
         If projectFS = PRFS_NONE Then setProjectedWindowFocus(pointedWindowHwnd)
 
-        myProjectingContourForm.resetPen(1)
+        myProjectingContourForm.resetPen(CONTOUR_PROJECTING)
         myProjectingContourForm.draw()
         myProjectingContourForm.draw()
 
@@ -373,7 +373,7 @@ Module ProjectionTools
         If useInternalProjector Then
             sendNotification("PROJECTED_AREA_TITLE")
         Else
-            setNotification(True, projectedAreaTitle, 0)
+            setNotification(True, projectedAreaTitle, NT_SHOWING)
         End If
 
         showPenButton(True)

@@ -496,14 +496,14 @@ Module Tools
 
             'comes VNC when projected window is resized
         ElseIf m.Msg = WM_USER + 9 Then
-            If ProjectionTools.projectFS = 0 Then
+            If ProjectionTools.projectFS = ProjectionTools.PRFS_NONE Then
                 System.Console.WriteLine("msg from VNC : resized")
                 projectedWindowModified(True)
             End If
 
             'comes VNC when projected window is moved
         ElseIf m.Msg = WM_USER + 10 Then
-            If ProjectionTools.projectFS = 0 Then
+            If ProjectionTools.projectFS = ProjectionTools.PRFS_NONE Then
                 System.Console.WriteLine("msg from VNC : moved")
                 projectedWindowModified(False)
             End If
@@ -572,7 +572,7 @@ Module Tools
 
     Public Sub onWandMouseDown()
         myDraftingContourForm.Show()
-        myDraftingContourForm.resetPen(0)
+        myDraftingContourForm.resetPen(CONTOUR_SELECTING)
 
 
         ' Capture sends every mouse message to the projector window even while the cursor is over
@@ -656,13 +656,13 @@ Module Tools
         frm.TopMost = False
     End Sub
 
-    Public Sub setNotification(ByVal showIt As Boolean, Optional ByVal text As String = "", Optional ByVal type As Integer = 1)
+    Public Sub setNotification(ByVal showIt As Boolean, Optional ByVal text As String = "", Optional ByVal type As Integer = NT_NOTIFYING)
 
-        ' Only type 0 gets the "Showing: " prefix. The stop button is shown only with the external
-        ' projector and for type 0 or 2.
+        ' Only NT_SHOWING gets the "Showing: " prefix. The stop button is shown only with the
+        ' external projector and for NT_SHOWING or NT_CONNECTING.
         form1.notificationLabel.Text = IIf(type = NT_SHOWING, "Showing: ", "") & text
         form1.notificationLabel.Visible = showIt
-        form1.stopProjectionButton.Visible = (Not Preferences.useInternalProjector And (type = 0 Or type = 2))
+        form1.stopProjectionButton.Visible = (Not Preferences.useInternalProjector And (type = NT_SHOWING Or type = NT_CONNECTING))
 
     End Sub
 
