@@ -129,9 +129,7 @@ Module CaptureTools
         retval = DeleteDC(memdc)
 
         ' Load the captured bitmap into a new image
-        Dim clipboardImage As Bitmap = System.Drawing.Image.FromHbitmap(New System.IntPtr(bmap))
-
-        bmp = clipboardImage
+        bmp = System.Drawing.Image.FromHbitmap(New System.IntPtr(bmap))
 
         ' Delete the GDI bitmap after the new image is made
         DeleteObject(bmap)

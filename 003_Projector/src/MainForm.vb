@@ -707,10 +707,8 @@ Public Class MainForm
         ' A new list is built on every call. enumApplications appends to it, and the list is sent
         ' only after enumeration ends.
         Tools.applications = New ArrayList()
-        Dim f As System.Delegate
-        f = New Tools.EnumDelegate(AddressOf enumApplications)
         Tools.ShowOnlyVisibleWindowsInList = Preferences.ShowOnlyVisibleWindowsInList
-        Tools.EnumDesktopWindows(IntPtr.Zero, f, IntPtr.Zero)
+        Tools.EnumDesktopWindows(IntPtr.Zero, New Tools.EnumDelegate(AddressOf enumApplications), IntPtr.Zero)
         ' send Data back to Server
         FlashModule.sendApplications()
     End Sub

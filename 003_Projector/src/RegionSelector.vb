@@ -45,7 +45,7 @@ Public Class RegionSelector
 
     Public Sub startSelection(ByVal worked As Boolean)
         ' CaptureTools.bmp must be captured before this is called.
-        image.Image = CType(CaptureTools.bmp, Image)         'set the background
+        image.Image = CaptureTools.bmp                       'set the background
         Me.Width = CaptureTools.bmp.Width                    'resize self and picture
         Me.Height = CaptureTools.bmp.Height
         image.Width = Me.Width

@@ -689,11 +689,9 @@ Module Tools
 
     Public Sub beginFindingSCHWND()
         'Basically search the desktop for the SC window
-        Dim tmp As Object = New EnumDelegate(AddressOf checkIfWindowIsSC)
-        Dim pIW As IntPtr
         ' This also refreshes ShowOnlyVisibleWindowsInList from the preferences as a side effect.
         ShowOnlyVisibleWindowsInList = Preferences.ShowOnlyVisibleWindowsInList
-        EnumDesktopWindows(IntPtr.Zero, tmp, pIW)
+        EnumDesktopWindows(IntPtr.Zero, New EnumDelegate(AddressOf checkIfWindowIsSC), IntPtr.Zero)
 
     End Sub
 
