@@ -155,7 +155,6 @@ Public Class MainForm
             projectFullScreenButton.Visible = True
             projectRegionButton.Visible = True
             projectFromListButton.Visible = True
-            ' ##
             Tools.beginFindingSCHWND()
         End If
         TabControl1.Enabled = True
@@ -185,7 +184,6 @@ Public Class MainForm
     End Sub
 
 
-    ' ##
     '------------------------------------------------------------------------------
     ' setShowState
     ' show/hide main form
@@ -198,7 +196,6 @@ Public Class MainForm
         End If
 
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' ending(setin delegator)
     '-----------------------------------------------------------------------------
@@ -206,7 +203,6 @@ Public Class MainForm
         ProjectionTools.onStopProjectionClicked()
     End Sub
 
-    '##
     '------------------------------------------------------------------------------
     ' projectWand_MouseDown(sets event handler  for designate ready)
     '
@@ -219,28 +215,24 @@ Public Class MainForm
         PrEvents.designSelectedWindowReadyHandler(New PrEvents.SelectedWindowReadyEventHandler(AddressOf ProjectionTools.projectPointedWindow))
         Tools.onWandMouseDown()
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' penButton_Click (set in display)
     '-----------------------------------------------------------------------------
     Public Sub penButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles penButton.Click
         Tools.myProjectingContourForm.penButton_clicked()
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' clearDrawingButton_Click (event handler for clearing drawing)
     '-----------------------------------------------------------------------------
     Private Sub clearDrawingButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Tools.myDrawingForm.clear()
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' projectRegionButton_Click  (event handler for projecting a region)
     '-----------------------------------------------------------------------------
     Private Sub projectRegionButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles projectRegionButton.Click
         showRegionForm()
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' showRegionForm
     '-----------------------------------------------------------------------------
@@ -255,7 +247,6 @@ Public Class MainForm
         Tools.frmRegion.Show()
 
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' captureFullScreen_Click
     '-----------------------------------------------------------------------------
@@ -276,7 +267,6 @@ Public Class MainForm
             Tools.displayError("snapshot_error", "UNKNOWN")
         End If
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' captureRegionButton_Click
     '-----------------------------------------------------------------------------
@@ -290,7 +280,6 @@ Public Class MainForm
             Tools.displayError("snapshot_error", "UNKNOWN")
         End If
     End Sub
-    ' ##
     '-------------------------------------------------------------------------
     ' captureWand_MouseDown
     '-------------------------------------------------------------------------
@@ -298,14 +287,12 @@ Public Class MainForm
         PrEvents.designSelectedWindowReadyHandler(New PrEvents.SelectedWindowReadyEventHandler(AddressOf CaptureTools.capturePointedWindow))
         Tools.onWandMouseDown()
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' thumbnail_Click
     '-----------------------------------------------------------------------------
     Private Sub thumbnail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles thumbnail.Click
         zoomThumbnail()
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' zoomThumbnail
     '-----------------------------------------------------------------------------
@@ -314,7 +301,6 @@ Public Class MainForm
         Dim z As New ImagePreviewForm
         z.showImage(CaptureTools.bmp)
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' uploadButton_Click
     '-----------------------------------------------------------------------------
@@ -327,7 +313,6 @@ Public Class MainForm
             CaptureTools.uploadBmpToServer()
         End If
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' settingsCaptButton_Click
     '-----------------------------------------------------------------------------
@@ -338,7 +323,6 @@ Public Class MainForm
         End If
         Tools.bringUp(Tools.mySettingsCapt)
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' projectFullScreenButton_Click
     '-----------------------------------------------------------------------------
@@ -427,7 +411,6 @@ Public Class MainForm
         showMonitorIDForms(monitors)
 
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' projectRegionButton_MouseHover
     '-----------------------------------------------------------------------------
@@ -436,98 +419,84 @@ Public Class MainForm
         ' buttons of the same kind share these images.
         Me.projectRegionButton.Image = Tools.region1Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' projectRegionButton_MouseLeave
     '-----------------------------------------------------------------------------
     Private Sub projectRegionButton_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles projectRegionButton.MouseLeave
         Me.projectRegionButton.Image = Tools.region2Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' projectFullScreenButton_MouseHover
     '-----------------------------------------------------------------------------
     Private Sub projectFullScreenButton_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles projectFullScreenButton.MouseHover
         Me.projectFullScreenButton.Image = Tools.fullscreen1Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' projectFullScreenButton_MouseLeave
     '-----------------------------------------------------------------------------
     Private Sub projectFullScreenButton_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles projectFullScreenButton.MouseLeave
         Me.projectFullScreenButton.Image = Tools.fullscreen2Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' projectWand_MouseHover
     '-----------------------------------------------------------------------------
     Private Sub projectWand_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles projectWand.MouseHover
         Me.projectWand.Image = Tools.wand1Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' projectWand_MouseLeave
     '-----------------------------------------------------------------------------
     Private Sub projectWand_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles projectWand.MouseLeave
         Me.projectWand.Image = Tools.wand2Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' projectFromListButton_MouseHover
     '-----------------------------------------------------------------------------
     Private Sub projectFromListButton_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles projectFromListButton.MouseHover
         Me.projectFromListButton.Image = Tools.list1Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' projectFromListButton_MouseLeave
     '-----------------------------------------------------------------------------
     Private Sub projectFromListButton_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles projectFromListButton.MouseLeave
         Me.projectFromListButton.Image = Tools.list2Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' captureRegionButton_MouseHover
     '-----------------------------------------------------------------------------
     Private Sub captureRegionButton_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles captureRegionButton.MouseHover
         Me.captureRegionButton.Image = Tools.region1Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' captureRegionButton_MouseLeave
     '-----------------------------------------------------------------------------
     Private Sub captureRegionButton_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles captureRegionButton.MouseLeave
         Me.captureRegionButton.Image = Tools.region2Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' captureFullScreen_MouseHover
     '-----------------------------------------------------------------------------
     Private Sub captureFullScreen_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles captureFullScreen.MouseHover
         Me.captureFullScreen.Image = Tools.fullscreen1Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' captureFullScreen_MouseLeave
     '-----------------------------------------------------------------------------
     Private Sub captureFullScreen_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles captureFullScreen.MouseLeave
         Me.captureFullScreen.Image = Tools.fullscreen2Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' captureWand_MouseHover
     '-----------------------------------------------------------------------------
     Private Sub captureWand_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles captureWand.MouseHover
         Me.captureWand.Image = Tools.wand1Pic
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' captureWand_MouseLeave
     '-----------------------------------------------------------------------------
     Private Sub captureWand_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles captureWand.MouseLeave
         Me.captureWand.Image = Tools.wand2Pic
     End Sub
-    ' ###
     Private Sub projectorHelpButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles projectorHelpButton.Click
         Tools.openBrowserAt("http://support.dalrafen.com/index.php?_m=knowledgebase&_a=view&parentcategoryid=14&pcid=1&nav=0,1> &_a=view&parentcategoryid=14&pcid=1&nav=0,1")
     End Sub
@@ -628,7 +597,6 @@ Public Class MainForm
     ' Populate the menu of application namess  and handles
     '-----------------------------------------------------------------------------
     Private Sub PopulateApplicationList()
-        ' ##
         ApplicationMenu.MenuItems.Clear()
 
         ' The delegate is held in a field so it stays reachable while native code calls back into
@@ -683,7 +651,6 @@ Public Class MainForm
         Return True
 
     End Function
-    ' ##
     '------------------------------------------------------------------------------
     ' showMonitorIDForms
     ' show Large forms with the  monitor # on all monitors
@@ -697,7 +664,6 @@ Public Class MainForm
         ' after 5 s.
         ProjectionTools.timerMon = Tools.callLater(AddressOf ProjectionTools.closeMonitorIDForms, 5000)
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' getApplications
     '
@@ -712,7 +678,6 @@ Public Class MainForm
         ' send Data back to Server
         FlashModule.sendApplications()
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' enumApplications
     '
@@ -766,7 +731,6 @@ Public Class MainForm
 
         Return True
     End Function
-    ' ###
     '------------------------------------------------------------------------------
     ' projectFromList
     '------------------------------------------------------------------------------
@@ -796,7 +760,6 @@ Public Class MainForm
         ' delayed projection.
         Tools.SetForegroundWindow(hwnd)
     End Sub
-    ' ###
     '------------------------------------------------------------------------------
     ' MonitorMenu_Disposed
     '
@@ -809,7 +772,6 @@ Public Class MainForm
         Next f
     End Sub
 
-    '##
     '------------------------------------------------------------------------------
     ' displayMonitorLabels
     ' show large form on all screens displaying the Monitor ID
@@ -818,19 +780,15 @@ Public Class MainForm
         showMonitorIDForms(ProjectionTools.monitors)
     End Sub
 
-    '##
-    '#####################################################################################
     '----------------------------------------------------------------------------------
     ' onFMSConnectionFailing
     ' We couldn't connect to the FMS server-- tell the user and shut down projector
     '-----------------------------------------------------------------------------
-    ' ###
     Public Sub onFMSConnectionFailing()
         Tools.addLog(" CS Connection Failed!!!")
         MsgBox("Connection with server failed. Please click OK, check your Internet connection and restart the Projector.", MsgBoxStyle.Critical, "Error")
         closeAll()
     End Sub
-    '###
     Public Sub projectMonitor(ByVal deviceIndex As Integer)
         ' deviceIndex is 1-based and must lie between 1 and the monitor count. For example, 2
         ' selects monitors(1), and -1 means all monitors.
@@ -862,7 +820,6 @@ Public Class MainForm
 
 
 
-    ' ##
     '------------------------------------------------------------------------------
     ' projectRegion
     '-----------------------------------------------------------------------------
@@ -873,11 +830,9 @@ Public Class MainForm
     End Sub
     '------------------------------------------------------------------------------
     ' projectionStoppedBySomeoneElse
-    ' ##
     '------------------------------------------------------------------------------
     Private Sub projectionStoppedBySomeoneElse(Optional ByVal sender As System.Object = Nothing, Optional ByVal e As System.EventArgs = Nothing)
     End Sub
-    ' ##
     '------------------------------------------------------------------------------
     ' updateRegionSettings
     '-----------------------------------------------------------------------------
@@ -950,7 +905,6 @@ Public Class MainForm
         Tools.addLog(st)
     End Sub
     Public Sub projectMonitor_(ByVal deviceIndex As Integer)
-        ' ##
         projectMonitor(deviceIndex)
     End Sub
     Public Sub projectApplication_(ByVal hwnd As Integer)
