@@ -95,7 +95,7 @@ namespace ColorPicker
         {
             // The interface ID of the control's event source interface, as passed to
             // FindConnectionPoint.
-            Guid riid = new Guid(new byte[] { 0xee, 0x8f, 0x70, 250, 0x42, 0x10, 0x4c, 0x42, 0x85, 0x68, 0xff, 0x10, 200, 0xf4, 0xae, 0x33 });
+            Guid riid = typeof(__ColorChooser).GUID;
 
             // Get the ConnectionPoint for the events we want to receive.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out this.m_ConnectionPoint);
